@@ -203,13 +203,7 @@ Public Class Form1
         RBrestart.Enabled = True
         RBlogoff.Enabled = True
         BtnSet.Enabled = True
-        Try
-            ActiveForm.Text = "PC Timer" ' remove displayed time from window title
-        Catch ex As Exception
-            ' when a blocking form appears and the tiner ends, sometimes, this part cause a timer error
-            ' and the ExitWindowsEx function wont't called.
-            ' just to be sure that errors will catched.
-        End Try
+        Me.Text = "PC Timer" ' remove displayed time from window title
         BtnPause.Enabled = False
         MIPause.Enabled = False
         SysTrayIcon.Text = "Status: Not Active"
