@@ -42,6 +42,13 @@ Public Class Form1
     Private Shared Function GetCurrentProcess() As IntPtr
     End Function
 
+    <DllImport("kernel32.dll", EntryPoint:="CloseHandle", _
+        CharSet:=CharSet.Ansi, SetLastError:=True, _
+        ExactSpelling:=True)> _
+    Private Shared Function CloseHandle( _
+        ByVal hObject As IntPtr) As Integer
+    End Function
+
     <DllImport("advapi32.dll", EntryPoint:="OpenProcessToken", _
         CharSet:=CharSet.Ansi, SetLastError:=True, _
         ExactSpelling:=True)> _
@@ -164,6 +171,7 @@ Public Class Form1
             ' The buffer length must match the size of the structure that receives the previous
             ' state.
             AdjustTokenPrivileges(hTokenHandle, 0, tkp, Marshal.SizeOf(tkpPrevious), tkpPrevious, ReturnLength)
+            CloseHandle(hTokenHandle)
 
         End If
 
