@@ -97,30 +97,30 @@ Public Class Form1
     ''' Holds the ExitWindowsEx flag for the checked option. It starts at 1 because the designer
     ''' checks Shut Down by default.
     ''' </summary>
-    Private argument As Integer = 1
+    Private exitFlag As Integer = 1
     ''' <summary>
-    ''' Each handler sets all three buttons and argument together, so the flag always matches the
+    ''' Each handler sets all three buttons and exitFlag together, so the flag always matches the
     ''' visible choice.
     ''' </summary>
     Private Sub RBShutDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RBShutDown.Click
         RBShutDown.Checked = True
         RBlogoff.Checked = False
         RBrestart.Checked = False
-        argument = 1
+        exitFlag = 1
     End Sub
 
     Private Sub RBrestart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RBrestart.Click
         RBShutDown.Checked = False
         RBlogoff.Checked = False
         RBrestart.Checked = True
-        argument = 2
+        exitFlag = 2
     End Sub
 
     Private Sub RBlogoff_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RBlogoff.Click
         RBShutDown.Checked = False
         RBlogoff.Checked = True
         RBrestart.Checked = False
-        argument = 0
+        exitFlag = 0
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -253,9 +253,9 @@ Public Class Form1
                     ' The timer is stopped before the call so no later tick repeats the exit
                     ' request.
                     Timer1.Enabled = False
-                    ' The flag comes from argument, so the selected radio button decides between
+                    ' exitFlag follows the selected radio button, so that button decides between
                     ' log off, shut down and restart.
-                    ExitWindowsEx(argument, &HFFFF)
+                    ExitWindowsEx(exitFlag, &HFFFF)
                 Else
                     HH.Value = HH.Value - 1
                     MM.Value = MM.Value + 59
